@@ -78,6 +78,9 @@ Module Module1
 
             Return True
         Catch ex As Exception
+            ' The hidden Excel would otherwise stay running: close it, dropping the unsaved book.
+            exApp.DisplayAlerts = False
+            exApp.Quit()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al exportar a Excel")
             Return False
         End Try

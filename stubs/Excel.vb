@@ -24,6 +24,13 @@ Namespace Global.Microsoft.Office.Interop.Excel
                 Next
             End Set
         End Property
+
+        Public Property DisplayAlerts As Boolean = True
+
+        ' Closing the application drops its workbooks unsaved.
+        Public Sub Quit()
+            Workbooks.Books.Clear()
+        End Sub
     End Class
 
     Public Class Workbooks
