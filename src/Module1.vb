@@ -48,7 +48,7 @@ Module Module1
 
             'Escribimos los títulos de las columnas en la primera fila
             For i As Integer = 1 To NCol
-                exHoja.Cells(1, i) = DGV.Columns(i - 1).Name.ToString
+                exHoja.Cells(1, i) = DGV.Columns(i - 1).Name
             Next
 
             'Recorremos todas las filas, y por cada fila todas las columnas
